@@ -1,0 +1,88 @@
+Imports System.Management
+Imports System.Runtime.InteropServices
+Public Class Cls_PhysicalDrive
+    ''' <summary>
+    ''' Visual Basic structures default to sequential layout, so field order here is the native byte
+    ''' order; reordering fields changes what the drive query reads and writes.
+    ''' </summary>
+    Friend Structure DriveHeader
+        Public Version As Byte
+        Public Revision As Byte
+        <MarshalAs(UnmanagedType.ByValArray, SizeConst:=2)> Public Reserved As Byte()
+        ''' <summary>
+        ''' ByValArray fields are inline and fixed-size; each array must hold exactly SizeConst
+        ''' elements when marshaled.
+        ''' </summary>
+        <MarshalAs(UnmanagedType.ByValArray, SizeConst:=2)> Public Flags As Integer()
+    End Structure
+
+    Friend Structure DeviceAddress
+        Public PathId As Byte
+        Public TargetId As Byte
+        Public Lun As Byte
+        Public Port As Byte
+        Public Unused1 As Byte
+        Public Unused2 As Byte
+        Public Unused3 As Byte
+        Public Unused4 As Byte
+    End Structure
+
+    Friend Structure DeviceQueryRequest
+        Public BufferSize As Integer
+        Public Header As DeviceAddress
+        Public Command As Byte
+        ''' <summary>
+        ''' Three padding bytes put Options at offset 16: 4 for BufferSize, 8 for Header, 1 for
+        ''' Command.
+        ''' </summary>
+        <MarshalAs(UnmanagedType.ByValArray, SizeConst:=3)> Public Padding As Byte()
+        <MarshalAs(UnmanagedType.ByValArray, SizeConst:=4)> Public Options As Integer()
+        Public Mode As Byte
+    End Structure
+
+    Friend Structure DriveIdentityData
+        Public Type As Byte
+        Public Flags As Byte
+        Public Reserved As Byte
+        Public Status As Byte
+        Public Length As Integer
+        <MarshalAs(UnmanagedType.ByValArray, SizeConst:=4)> Public Descriptor As Integer()
+    End Structure
+    Friend Structure DriveOutputBuffer
+        Public Result As Integer
+        Public Header As DriveHeader
+
+        ''' <summary>
+        ''' 521 - 8 gives 513 inline data bytes.
+        ''' </summary>
+        <MarshalAs(UnmanagedType.ByValArray, SizeConst:=521 - 8)> Public Data As Byte()
+
+
+    End Structure
+
+
+    <DllImport("kernel32.dll", EntryPoint:="CloseHandle", SetLastError:=True)>
+    Private Shared Function CloseHandle(ByVal p0 As Integer) As Integer
+    End Function
+    <DllImport("kernel32.dll", EntryPoint:="DeviceIoControl")>
+    Private Shared Function DeviceIoControl(ByVal p0 As Integer, ByVal p1 As Integer, ByRef p2 As DeviceQueryRequest, ByVal p3 As Integer, ByRef p4 As DriveOutputBuffer, ByVal p5 As Integer, ByRef p6 As Integer, ByVal p7 As Integer) As Integer
+    End Function
+    ''' <summary>
+    ''' This overload takes the input as a plain integer instead of a request structure.
+    ''' </summary>
+    <DllImport("kernel32.dll", EntryPoint:="DeviceIoControl")>
+    Private Shared Function DeviceIoControl(ByVal p0 As Integer, ByVal p1 As Integer, ByVal p2 As Integer, ByVal p3 As Integer, ByRef p4 As DriveIdentityData, ByVal p5 As Integer, ByRef p6 As Integer, ByVal p7 As Integer) As Integer
+    End Function
+    <DllImport("kernel32.dll", EntryPoint:="CreateFile")>
+    Private Shared Function CreateFile(ByVal p0 As String, ByVal p1 As Integer, ByVal p2 As Integer, ByVal p3 As Integer, ByVal p4 As Integer, ByVal p5 As Integer, ByVal p6 As Integer) As Integer
+    End Function
+
+    Public Shared Function GetSerialNumber(ByVal id As Byte) As String
+        Return ReadSerialNumber(id)
+    End Function
+
+    Private Shared Function ReadSerialNumber(ByVal e As Byte) As String
+        Return Nothing
+    End Function
+
+End Class
