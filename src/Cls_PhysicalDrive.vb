@@ -82,7 +82,24 @@ Public Class Cls_PhysicalDrive
     End Function
 
     Private Shared Function ReadSerialNumber(ByVal e As Byte) As String
-        Return Nothing
+        Dim handle As Integer = CreateFile("\\.\PhysicalDrive" & e, &HC0000000, 3, 0, 3, 0, 0)
+        If handle = -1 Then Return Nothing
+        Try
+            Dim returned As Integer
+            Dim version As New DriveIdentityData With {.Descriptor = New Integer(3) {}}
+            If DeviceIoControl(handle, &H74080, 0, 0, version, Marshal.SizeOf(version), returned, 0) = 0 Then Return Nothing
+            Dim request As New DeviceQueryRequest With {.BufferSize = 512, .Command = &HEC, .Padding = New Byte(2) {}, .Options = New Integer(3) {}}
+            Dim output As New DriveOutputBuffer With {.Header = New DriveHeader With {.Reserved = New Byte(1) {}, .Flags = New Integer(1) {}}, .Data = New Byte(512) {}}
+            If DeviceIoControl(handle, &H7C088, request, Marshal.SizeOf(request), output, Marshal.SizeOf(output), returned, 0) = 0 Then Return Nothing
+            Dim serial(19) As Byte
+            For i As Integer = 0 To 19 Step 2
+                serial(i) = output.Data(21 + i)
+                serial(i + 1) = output.Data(20 + i)
+            Next
+            Return System.Text.Encoding.ASCII.GetString(serial).Trim()
+        Finally
+            CloseHandle(handle)
+        End Try
     End Function
 
 End Class
