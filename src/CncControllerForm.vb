@@ -1287,10 +1287,10 @@ Partial Class CncControllerForm
         Me.CncStatusLabel.Text = fields(0)
         Dim machine As Single() = Nothing
         For Each field As String In fields
-            Dim parts As String() = field.Split(":"c)
-            If parts.Length <> 2 Then Continue For
-            Dim values As Single() = Array.ConvertAll(parts(1).Split(","c), Function(v) Single.Parse(v, CultureInfo.InvariantCulture))
-            Select Case parts(0)
+            Dim name As String = field.Split(":"c)(0)
+            If name <> "MPos" AndAlso name <> "WCO" AndAlso name <> "FS" Then Continue For
+            Dim values As Single() = Array.ConvertAll(field.Substring(name.Length + 1).Split(","c), Function(v) Single.Parse(v, CultureInfo.InvariantCulture))
+            Select Case name
                 Case "MPos" : machine = values
                 Case "WCO" : _workOffset = values
                 Case "FS" : Me.ActualSpeedLabel.Text = "Feed " & CodeNumber(values(0)) & "  Spindle " & CodeNumber(values(1))
@@ -1400,7 +1400,7 @@ Partial Class CncControllerForm
     Private Sub SizeCheckButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SizeCheckButton.Click
         Dim xs As New List(Of Single), ys As New List(Of Single)
         For Each line As String In If(_codeLines, New String() {})
-            For Each word As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(line.ToUpperInvariant(), "([XY])\s*(-?[0-9.]+)")
+            For Each word As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(line.ToUpperInvariant(), "([XY])\s*(-?[0-9]*\.?[0-9]+)")
                 Dim value As Single = Single.Parse(word.Groups(2).Value, CultureInfo.InvariantCulture)
                 If word.Groups(1).Value = "X" Then xs.Add(value) Else ys.Add(value)
             Next

@@ -23,18 +23,18 @@ Public Class ConnectionTests
 
     <Fact>
     Public Sub AutoConnectPassesAPortThatDoesNotAnswer()
-        LinkSilentPort("/dev/ttyUSB6")
+        LinkSilentPort("/dev/ttyACM6")
         Try
-            Using board As New Board("/dev/ttyUSB7"), form As CncControllerForm = ShowForm()
+            Using board As New Board("/dev/ttyACM7"), form As CncControllerForm = ShowForm()
                 form.AutoConnDelay1TextBox.Text = "300"
                 Press(form.ScanButton)
-                Assert.True(form.PortNameComboBox.Items.IndexOf("/dev/ttyUSB6") < form.PortNameComboBox.Items.IndexOf("/dev/ttyUSB7"))
+                Assert.Equal({"/dev/ttyACM6", "/dev/ttyACM7"}, form.PortNameComboBox.Items.Cast(Of String).Take(2))
                 Press(form.AutoConnectButton)
                 WaitFor(Function() form.ConnectionStatusLabel.Text.StartsWith("Controller found"), "auto-connect")
-                Assert.Equal("/dev/ttyUSB7", form.PortNameComboBox.Text)
+                Assert.Equal("/dev/ttyACM7", form.PortNameComboBox.Text)
             End Using
         Finally
-            File.Delete("/dev/ttyUSB6")
+            File.Delete("/dev/ttyACM6")
         End Try
     End Sub
 
