@@ -1,4 +1,6 @@
 Public Class CodeTests
+    Private Declare Function SetThreadExecutionState Lib "Kernel32" (ByVal esFlags As Integer) As Integer
+
     Private Shared Function LoadCode(ByVal form As CncControllerForm, ByVal ParamArray lines As String()) As String
         Dim fileName As String = Path.Combine(Path.GetTempPath(), "code.nc")
         File.WriteAllLines(fileName, lines)
@@ -13,6 +15,7 @@ Public Class CodeTests
             LoadCode(form, "G0 X1 Y1", "G0 X2 Y3", "G1 X7 Y4 F500")
             Assert.Equal(3, form.ListView1.Items.Count)
             form.StartLineTextBox.Text = "2"
+            SetThreadExecutionState(0)
             Press(form.StartButton)
             WaitFor(Function() form.StartButton.Text = "Start", "the end of the run")
             Assert.Equal(2, form.ProgressBar1.Value)
@@ -20,6 +23,7 @@ Public Class CodeTests
             Assert.True(form.ListView1.Items(2).Selected)
             WaitFor(Function() form.MpxTextBox.Text = "7" AndAlso form.MpyTextBox.Text = "4", "the last position")
             Assert.Equal("Done, 0 errors", form.ConnectionStatusLabel.Text)
+            Assert.Equal(&H80000000, SetThreadExecutionState(0))
         End Using
     End Sub
 
