@@ -62,27 +62,27 @@ Public Class Cls_PhysicalDrive
 
 
     <DllImport("kernel32.dll", EntryPoint:="CloseHandle", SetLastError:=True)>
-    Private Shared Function CloseHandle(ByVal p0 As Integer) As Integer
+    Private Shared Function CloseHandle(ByVal handle As Integer) As Integer
     End Function
     <DllImport("kernel32.dll", EntryPoint:="DeviceIoControl")>
-    Private Shared Function DeviceIoControl(ByVal p0 As Integer, ByVal p1 As Integer, ByRef p2 As DeviceQueryRequest, ByVal p3 As Integer, ByRef p4 As DriveOutputBuffer, ByVal p5 As Integer, ByRef p6 As Integer, ByVal p7 As Integer) As Integer
+    Private Shared Function DeviceIoControl(ByVal handle As Integer, ByVal ioControlCode As Integer, ByRef inBuffer As DeviceQueryRequest, ByVal inBufferSize As Integer, ByRef outBuffer As DriveOutputBuffer, ByVal outBufferSize As Integer, ByRef bytesReturned As Integer, ByVal overlapped As Integer) As Integer
     End Function
     ''' <summary>
     ''' This overload takes the input as a plain integer instead of a request structure.
     ''' </summary>
     <DllImport("kernel32.dll", EntryPoint:="DeviceIoControl")>
-    Private Shared Function DeviceIoControl(ByVal p0 As Integer, ByVal p1 As Integer, ByVal p2 As Integer, ByVal p3 As Integer, ByRef p4 As DriveIdentityData, ByVal p5 As Integer, ByRef p6 As Integer, ByVal p7 As Integer) As Integer
+    Private Shared Function DeviceIoControl(ByVal handle As Integer, ByVal ioControlCode As Integer, ByVal inBuffer As Integer, ByVal inBufferSize As Integer, ByRef outBuffer As DriveIdentityData, ByVal outBufferSize As Integer, ByRef bytesReturned As Integer, ByVal overlapped As Integer) As Integer
     End Function
     <DllImport("kernel32.dll", EntryPoint:="CreateFile")>
-    Private Shared Function CreateFile(ByVal p0 As String, ByVal p1 As Integer, ByVal p2 As Integer, ByVal p3 As Integer, ByVal p4 As Integer, ByVal p5 As Integer, ByVal p6 As Integer) As Integer
+    Private Shared Function CreateFile(ByVal fileName As String, ByVal desiredAccess As Integer, ByVal shareMode As Integer, ByVal securityAttributes As Integer, ByVal creationDisposition As Integer, ByVal flagsAndAttributes As Integer, ByVal templateFile As Integer) As Integer
     End Function
 
-    Public Shared Function GetSerialNumber(ByVal id As Byte) As String
-        Return ReadSerialNumber(id)
+    Public Shared Function GetSerialNumber(ByVal driveNumber As Byte) As String
+        Return ReadSerialNumber(driveNumber)
     End Function
 
-    Private Shared Function ReadSerialNumber(ByVal e As Byte) As String
-        Dim handle As Integer = CreateFile("\\.\PhysicalDrive" & e, &HC0000000, 3, 0, 3, 0, 0)
+    Private Shared Function ReadSerialNumber(ByVal driveNumber As Byte) As String
+        Dim handle As Integer = CreateFile("\\.\PhysicalDrive" & driveNumber, &HC0000000, 3, 0, 3, 0, 0)
         If handle = -1 Then Return Nothing
         Try
             Dim returned As Integer
