@@ -6,51 +6,51 @@ Public Class Cls_PhysicalDrive
     ''' order; reordering fields changes what the drive query reads and writes.
     ''' </summary>
     Friend Structure DriveHeader
-        Public Version As Byte
-        Public Revision As Byte
+        Public DriverError As Byte
+        Public IdeError As Byte
         <MarshalAs(UnmanagedType.ByValArray, SizeConst:=2)> Public Reserved As Byte()
         ''' <summary>
         ''' ByValArray fields are inline and fixed-size; each array must hold exactly SizeConst
         ''' elements when marshaled.
         ''' </summary>
-        <MarshalAs(UnmanagedType.ByValArray, SizeConst:=2)> Public Flags As Integer()
+        <MarshalAs(UnmanagedType.ByValArray, SizeConst:=2)> Public ReservedWords As Integer()
     End Structure
 
     Friend Structure DeviceAddress
-        Public PathId As Byte
-        Public TargetId As Byte
-        Public Lun As Byte
-        Public Port As Byte
-        Public Unused1 As Byte
-        Public Unused2 As Byte
-        Public Unused3 As Byte
-        Public Unused4 As Byte
+        Public Features As Byte
+        Public SectorCount As Byte
+        Public SectorNumber As Byte
+        Public CylinderLow As Byte
+        Public CylinderHigh As Byte
+        Public DriveHead As Byte
+        Public Command As Byte
+        Public Reserved As Byte
     End Structure
 
     Friend Structure DeviceQueryRequest
         Public BufferSize As Integer
-        Public Header As DeviceAddress
-        Public Command As Byte
+        Public Registers As DeviceAddress
+        Public DriveNumber As Byte
         ''' <summary>
-        ''' Three padding bytes put Options at offset 16: 4 for BufferSize, 8 for Header, 1 for
-        ''' Command.
+        ''' Three padding bytes put ReservedWords at offset 16: 4 for BufferSize, 8 for Registers,
+        ''' 1 for DriveNumber.
         ''' </summary>
         <MarshalAs(UnmanagedType.ByValArray, SizeConst:=3)> Public Padding As Byte()
-        <MarshalAs(UnmanagedType.ByValArray, SizeConst:=4)> Public Options As Integer()
-        Public Mode As Byte
+        <MarshalAs(UnmanagedType.ByValArray, SizeConst:=4)> Public ReservedWords As Integer()
+        Public Data As Byte
     End Structure
 
     Friend Structure DriveIdentityData
-        Public Type As Byte
-        Public Flags As Byte
+        Public Version As Byte
+        Public Revision As Byte
         Public Reserved As Byte
-        Public Status As Byte
-        Public Length As Integer
-        <MarshalAs(UnmanagedType.ByValArray, SizeConst:=4)> Public Descriptor As Integer()
+        Public DeviceMap As Byte
+        Public Capabilities As Integer
+        <MarshalAs(UnmanagedType.ByValArray, SizeConst:=4)> Public ReservedWords As Integer()
     End Structure
     Friend Structure DriveOutputBuffer
-        Public Result As Integer
-        Public Header As DriveHeader
+        Public BufferSize As Integer
+        Public Status As DriveHeader
 
         ''' <summary>
         ''' 521 - 8 gives 513 inline data bytes.
@@ -86,10 +86,10 @@ Public Class Cls_PhysicalDrive
         If handle = -1 Then Return Nothing
         Try
             Dim returned As Integer
-            Dim version As New DriveIdentityData With {.Descriptor = New Integer(3) {}}
+            Dim version As New DriveIdentityData With {.ReservedWords = New Integer(3) {}}
             If DeviceIoControl(handle, &H74080, 0, 0, version, Marshal.SizeOf(version), returned, 0) = 0 Then Return Nothing
-            Dim request As New DeviceQueryRequest With {.BufferSize = 512, .Command = &HEC, .Padding = New Byte(2) {}, .Options = New Integer(3) {}}
-            Dim output As New DriveOutputBuffer With {.Header = New DriveHeader With {.Reserved = New Byte(1) {}, .Flags = New Integer(1) {}}, .Data = New Byte(512) {}}
+            Dim request As New DeviceQueryRequest With {.BufferSize = 512, .DriveNumber = &HEC, .Padding = New Byte(2) {}, .ReservedWords = New Integer(3) {}}
+            Dim output As New DriveOutputBuffer With {.Status = New DriveHeader With {.Reserved = New Byte(1) {}, .ReservedWords = New Integer(1) {}}, .Data = New Byte(512) {}}
             If DeviceIoControl(handle, &H7C088, request, Marshal.SizeOf(request), output, Marshal.SizeOf(output), returned, 0) = 0 Then Return Nothing
             Dim serial(19) As Byte
             For i As Integer = 0 To 19 Step 2
