@@ -88,7 +88,7 @@ Public Class Cls_PhysicalDrive
             Dim returned As Integer
             Dim version As New DriveIdentityData With {.ReservedWords = New Integer(3) {}}
             If DeviceIoControl(handle, &H74080, 0, 0, version, Marshal.SizeOf(version), returned, 0) = 0 Then Return Nothing
-            Dim request As New DeviceQueryRequest With {.BufferSize = 512, .DriveNumber = &HEC, .Padding = New Byte(2) {}, .ReservedWords = New Integer(3) {}}
+            Dim request As New DeviceQueryRequest With {.BufferSize = 512, .Registers = New DeviceAddress With {.Command = &HEC}, .DriveNumber = driveNumber, .Padding = New Byte(2) {}, .ReservedWords = New Integer(3) {}}
             Dim output As New DriveOutputBuffer With {.Status = New DriveHeader With {.Reserved = New Byte(1) {}, .ReservedWords = New Integer(1) {}}, .Data = New Byte(512) {}}
             If DeviceIoControl(handle, &H7C088, request, Marshal.SizeOf(request), output, Marshal.SizeOf(output), returned, 0) = 0 Then Return Nothing
             Dim serial(19) As Byte

@@ -43,7 +43,7 @@ int DeviceIoControl(int handle, int code, unsigned char *in, int in_size, unsign
         *returned = 24;
         return 1;
     }
-    if (code == SMART_RCV_DRIVE_DATA && in_size >= 13 && in[12] == IDENTIFY && out_size >= 16 + 512) {
+    if (code == SMART_RCV_DRIVE_DATA && in_size >= 13 && in[10] == IDENTIFY && in[12] == drive && out_size >= 16 + 512) {
         unsigned char *identify = out + 16;
         size_t length = strlen(drive_serial[drive]);
         memset(identify + 20, ' ', 20);
