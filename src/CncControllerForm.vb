@@ -155,7 +155,7 @@ Partial Class CncControllerForm
     Friend WithEvents Label26 As System.Windows.Forms.Label
     Friend WithEvents Label27 As System.Windows.Forms.Label
     Friend WithEvents Label29 As System.Windows.Forms.Label
-    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents JogStepTextBox As System.Windows.Forms.TextBox
     Friend WithEvents EnforcementSendCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents RadioAbs2 As System.Windows.Forms.RadioButton
     Friend WithEvents RadioAbs1 As System.Windows.Forms.RadioButton
@@ -363,7 +363,7 @@ Partial Class CncControllerForm
     Friend WithEvents StartLineTextBox As System.Windows.Forms.TextBox
     Friend WithEvents CheckBox3 As System.Windows.Forms.CheckBox
     Friend WithEvents FontDialog1 As System.Windows.Forms.FontDialog
-    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+    Friend WithEvents PutTxtTextBox As System.Windows.Forms.TextBox
     Friend WithEvents PutTxtButton As System.Windows.Forms.Button
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
@@ -638,9 +638,9 @@ Partial Class CncControllerForm
         Me.WpxTextBox = New System.Windows.Forms.TextBox()
         Me.WpyTextBox = New System.Windows.Forms.TextBox()
         Me.WpzTextBox = New System.Windows.Forms.TextBox()
-        Me.TextBox2 = New System.Windows.Forms.TextBox()
+        Me.JogStepTextBox = New System.Windows.Forms.TextBox()
         Me.StartLineTextBox = New System.Windows.Forms.TextBox()
-        Me.TextBox4 = New System.Windows.Forms.TextBox()
+        Me.PutTxtTextBox = New System.Windows.Forms.TextBox()
         Me.PrintWTextBox = New System.Windows.Forms.TextBox()
         Me.PrintHTextBox = New System.Windows.Forms.TextBox()
         Me.PrintSpeedTextBox = New System.Windows.Forms.TextBox()
@@ -743,7 +743,7 @@ Partial Class CncControllerForm
         Place(Me.GroupBox7, Me.GoZUpButton, "Z+", 244, 20, 60)
         Place(Me.GroupBox7, Me.GoZDownButton, "Z-", 244, 80, 60)
         Place(Me.GroupBox7, Me.Label29, "Step (mm)", 320, 24, 100)
-        Place(Me.GroupBox7, Me.TextBox2, "1", 320, 50, 90)
+        Place(Me.GroupBox7, Me.JogStepTextBox, "1", 320, 50, 90)
         Place(Me.GroupBox7, Me.GoMHomeButton, "Home", 10, 140, 64)
         Place(Me.GroupBox7, Me.GoWHomeButton, "To zero", 78, 140, 64)
         Place(Me.GroupBox7, Me.CleanAlarmButton, "Unlock", 146, 140, 64)
@@ -798,7 +798,7 @@ Partial Class CncControllerForm
         Place(Me.TabPage3, Me.OpenPicButton, "Open picture...", 8, 8, 120)
         Place(Me.TabPage3, Me.SavePicButton, "Save picture...", 134, 8, 120)
         Place(Me.TabPage3, Me.Label5, "Text", 440, 12, 40)
-        Place(Me.TabPage3, Me.TextBox4, "", 484, 9, 250)
+        Place(Me.TabPage3, Me.PutTxtTextBox, "", 484, 9, 250)
         Place(Me.TabPage3, Me.PutTxtButton, "Text to picture...", 740, 8, 134)
         Place(Me.TabPage3, Me.PictureBox1, "", 8, 40, 420)
         Place(Me.TabPage3, Me.PictureBox2, "", 440, 40, 434)
@@ -1308,7 +1308,7 @@ Partial Class CncControllerForm
 #Region " Machine commands "
     Private Sub Jog_Click(ByVal sender As Object, ByVal e As EventArgs) Handles GoUpButton.Click, GoDownButton.Click, GoLeftButton.Click, GoRightButton.Click, GoZUpButton.Click, GoZDownButton.Click
         Dim stepSize As Single
-        If Not ReadNumber(Me.TextBox2, stepSize) Then
+        If Not ReadNumber(Me.JogStepTextBox, stepSize) Then
             Say("The jog step is not a number")
             Return
         End If
@@ -1513,16 +1513,16 @@ Partial Class CncControllerForm
     End Sub
 
     Private Sub PutTxtButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PutTxtButton.Click
-        If Me.TextBox4.Text = "" Then
+        If Me.PutTxtTextBox.Text = "" Then
             Say("Type a text first")
             Return
         End If
         If Me.FontDialog1.ShowDialog() <> DialogResult.OK Then Return
-        Dim size As Size = TextRenderer.MeasureText(Me.TextBox4.Text, Me.FontDialog1.Font)
+        Dim size As Size = TextRenderer.MeasureText(Me.PutTxtTextBox.Text, Me.FontDialog1.Font)
         Dim picture As New Bitmap(size.Width, size.Height)
         Using graphics As Graphics = Graphics.FromImage(picture)
             graphics.Clear(Color.White)
-            TextRenderer.DrawText(graphics, Me.TextBox4.Text, Me.FontDialog1.Font, New Point(0, 0), Color.Black)
+            TextRenderer.DrawText(graphics, Me.PutTxtTextBox.Text, Me.FontDialog1.Font, New Point(0, 0), Color.Black)
         End Using
         ShowPicture(picture)
     End Sub

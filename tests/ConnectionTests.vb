@@ -53,13 +53,13 @@ Public Class ConnectionTests
     <Fact>
     Public Sub JogMovesTheMachineAndZeroSetsTheWorkPosition()
         Using board As New Board("/dev/ttyUSB7"), form As CncControllerForm = Connect(board)
-            form.TextBox2.Text = "5"
+            form.JogStepTextBox.Text = "5"
             Press(form.GoRightButton)
             WaitFor(Function() form.MpxTextBox.Text = "5", "the jog")
             Press(form.ClearXButton)
             WaitFor(Function() form.WpxTextBox.Text = "0", "zero X")
             Assert.Equal("5", form.MpxTextBox.Text)
-            form.TextBox2.Text = "five"
+            form.JogStepTextBox.Text = "five"
             Press(form.GoRightButton)
             Assert.Equal("The jog step is not a number", form.ConnectionStatusLabel.Text)
         End Using

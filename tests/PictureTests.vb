@@ -56,7 +56,7 @@ Public Class PictureTests
         Using form As CncControllerForm = ShowForm()
             Press(form.PutTxtButton)
             Assert.Equal("Type a text first", form.ConnectionStatusLabel.Text)
-            form.TextBox4.Text = "CNC text"
+            form.PutTxtTextBox.Text = "CNC text"
             PressAndAccept(form.PutTxtButton)
             Assert.True(form.PictureBox1.Image.Width > form.PictureBox1.Image.Height)
         End Using
